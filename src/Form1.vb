@@ -99,7 +99,7 @@ Public Class Form1
         About.ShowDialog()
     End Sub
 
-    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         Dim Win As Form
         Dim Str As String
         Str = My.Resources.Help
