@@ -48,9 +48,9 @@ Public Class Form1
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim g = Graphics.FromImage(PixelBmp)
-        ' Only the source pixel at PixelLocation lands in the 1x1 PixelBmp; the rest of the
-        ' copy is clipped, so GetPixel(0, 0) reads the live colour at that point.
-        g.CopyFromScreen(PixelLocation.X, PixelLocation.Y, 0, 0, Screen.PrimaryScreen.Bounds.Size)
+        ' Only the one pixel at PixelLocation is copied into the 1x1 PixelBmp, so GetPixel(0, 0)
+        ' reads the live colour at that point.
+        g.CopyFromScreen(PixelLocation.X, PixelLocation.Y, 0, 0, New Size(1, 1))
         g.Dispose()
         ' Any difference in A, R, G or B counts as a change.
         If PixelBmp.GetPixel(0, 0) <> PixelColour Then
@@ -86,7 +86,7 @@ Public Class Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim g = Graphics.FromImage(PixelBmp)
-        g.CopyFromScreen(PixelLocation.X, PixelLocation.Y, 0, 0, Screen.PrimaryScreen.Bounds.Size)
+        g.CopyFromScreen(PixelLocation.X, PixelLocation.Y, 0, 0, New Size(1, 1))
         g.Dispose()
         Timer1.Stop()
         MessageBox.Show("Pixel color change detector stopped.")
