@@ -4,5 +4,4 @@ Public Class About
         LabelTitle.Text = My.Application.Info.Title
         LabelVersion.Text = "Version " + My.Application.Info.Version.ToString
     End Sub
-
 End Class

@@ -46,10 +46,10 @@ Public Class Form1Tests
         Loop
     End Sub
 
-    ' A borderless patch of colour at a known point of the screen, for Form1 to watch.
-    Private Shared Function ShowPatch(ByVal colour As Color) As Form
+    ' A borderless lime patch at a known point of the screen, for Form1 to watch.
+    Private Shared Function ShowPatch() As Form
         Dim Patch As New Form With {.FormBorderStyle = FormBorderStyle.None, .StartPosition = FormStartPosition.Manual,
-                                    .Bounds = New Rectangle(600, 500, 40, 40), .BackColor = colour, .ShowInTaskbar = False}
+                                    .Bounds = New Rectangle(600, 500, 40, 40), .BackColor = Color.Lime, .ShowInTaskbar = False}
         Patch.Show()
         Pump(300)
         Return Patch
@@ -147,7 +147,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub SelectPixelRecordsThePointAndItsSnapshotColour()
-        Using Patch = ShowPatch(Color.Lime), Main = SelectPixelAt(Patch)
+        Using Patch = ShowPatch(), Main = SelectPixelAt(Patch)
             Assert.Equal(New Point(610, 510), GetType(Form1).GetField("PixelLocation", Hidden).GetValue(Main))
             Assert.Equal(Color.Lime.ToArgb(), CType(GetType(Form1).GetField("PixelColour", Hidden).GetValue(Main), Color).ToArgb())
             Assert.True(Main.Timer1.Enabled)
@@ -157,7 +157,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ChangeOfThePixelIsReportedWithOldAndNewColour()
-        Using Patch = ShowPatch(Color.Lime), Main = SelectPixelAt(Patch)
+        Using Patch = ShowPatch(), Main = SelectPixelAt(Patch)
             Assert.Null(MessageOf(Sub() Pump(1500)))
             Assert.True(Main.Timer1.Enabled)
             Dim Message = MessageOf(Sub()
@@ -174,7 +174,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub StopDetectingStopsAndResetsTheButtons()
-        Using Patch = ShowPatch(Color.Lime), Main = SelectPixelAt(Patch)
+        Using Patch = ShowPatch(), Main = SelectPixelAt(Patch)
             Assert.Equal(": Pixel color change detector stopped.", MessageOf(AddressOf Main.Button2.PerformClick))
             Assert.False(Main.Timer1.Enabled)
             Assert.Equal("Select New Pixel", Main.Button1.Text)
