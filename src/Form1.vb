@@ -9,6 +9,7 @@ Public Class Form1
     Private WithEvents ScreenCopy As Control
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Timer1.Stop()
         ToolStrip1.Visible = False
         Button1.Text = "Reselect Pixel"
         Dim g = Graphics.FromImage(ScreenBmp)
