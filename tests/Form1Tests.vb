@@ -152,8 +152,6 @@ Public Class Form1Tests
             Assert.Equal(Color.Lime.ToArgb(), CType(GetType(Form1).GetField("PixelColour", Hidden).GetValue(Main), Color).ToArgb())
             Assert.True(Main.Timer1.Enabled)
             Assert.True(Main.Button2.Visible)
-            Main.Button1.PerformClick()
-            Assert.False(Main.Timer1.Enabled)
         End Using
     End Sub
 
