@@ -72,7 +72,6 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ToolStripButton3.CheckOnClick.ToString()
         ' The designer checks ToolStripButton5, so the form starts topmost.
         If ToolStripButton5.Checked = True Then Me.TopMost = True
     End Sub
