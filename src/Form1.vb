@@ -100,10 +100,7 @@ Public Class Form1
     End Sub
 
     Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
-        Dim Win As Form
-        Dim Str As String
-        Str = My.Resources.Help
-        Win = New Form
+        Dim Win As New Form
         Win.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedToolWindow
         Win.Width = 400
         Win.Height = 600
@@ -119,7 +116,7 @@ Public Class Form1
             .ReadOnly = True
         End With
         Win.Show()
-        page2.Text = Str
+        page2.Text = My.Resources.Help
     End Sub
 
     Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
