@@ -104,8 +104,8 @@ Public Class Form1
         Win.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedToolWindow
         Win.Width = 400
         Win.Height = 600
-        Dim page2 As New TextBox
-        With page2
+        Dim HelpBox As New TextBox
+        With HelpBox
             .Parent = Win
             .Top = 5
             .Left = 5
@@ -116,7 +116,7 @@ Public Class Form1
             .ReadOnly = True
         End With
         Win.Show()
-        page2.Text = My.Resources.Help
+        HelpBox.Text = My.Resources.Help
     End Sub
 
     Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
